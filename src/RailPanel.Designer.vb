@@ -1,0 +1,229 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class RailPanel
+    Inherits CreateInitialData.BasePanel
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.txtView = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.cmbFindFields = New CreateInitialData.CustomComboBox()
+        Me.cmbEncode = New CreateInitialData.CustomComboBox()
+        Me.txtFind = New CreateInitialData.UtilityTextBox()
+        Me.btnFind = New System.Windows.Forms.Button()
+        Me.btnFileRead = New System.Windows.Forms.Button()
+        Me.dgvImport = New System.Windows.Forms.DataGridView()
+        CType(Me.dgvImport, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label6.ForeColor = System.Drawing.Color.Red
+        Me.Label6.Location = New System.Drawing.Point(14, 82)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(684, 18)
+        Me.Label6.TabIndex = 33
+        Me.Label6.Text = "※http://www.ekidata.jp/からの沿線・駅データのダウンロードには会員登録が必要になります。（会員登録は無料です。）"
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label5.Location = New System.Drawing.Point(14, 16)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(584, 36)
+        Me.Label5.TabIndex = 32
+        Me.Label5.Text = "エンコード「UTF-8」を選択後、「読込」ボタンをクリックし、指定のCSVファイルを読み込みます。" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "ファイル読み込み後、登録を行うレコードにチェックを付けて、「次へ」ボタンをクリックしてください。" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label4.Location = New System.Drawing.Point(14, 59)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(212, 18)
+        Me.Label4.TabIndex = 17
+        Me.Label4.Text = "沿線データのダウンロードはこちら："
+        '
+        'LinkLabel1
+        '
+        Me.LinkLabel1.AutoSize = True
+        Me.LinkLabel1.Location = New System.Drawing.Point(227, 62)
+        Me.LinkLabel1.Name = "LinkLabel1"
+        Me.LinkLabel1.Size = New System.Drawing.Size(119, 12)
+        Me.LinkLabel1.TabIndex = 18
+        Me.LinkLabel1.TabStop = True
+        Me.LinkLabel1.Text = "http://www.ekidata.jp/"
+        '
+        'txtView
+        '
+        Me.txtView.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtView.BackColor = System.Drawing.Color.White
+        Me.txtView.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.txtView.Location = New System.Drawing.Point(843, 146)
+        Me.txtView.Multiline = True
+        Me.txtView.Name = "txtView"
+        Me.txtView.ReadOnly = True
+        Me.txtView.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtView.Size = New System.Drawing.Size(284, 434)
+        Me.txtView.TabIndex = 16
+        Me.txtView.TabStop = False
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label3.Location = New System.Drawing.Point(320, 111)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(68, 18)
+        Me.Label3.TabIndex = 13
+        Me.Label3.Text = "検索文字列"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label2.Location = New System.Drawing.Point(738, 111)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(104, 18)
+        Me.Label2.TabIndex = 15
+        Me.Label2.Text = "検索フィールド名"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label1.Location = New System.Drawing.Point(13, 111)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(68, 18)
+        Me.Label1.TabIndex = 14
+        Me.Label1.Text = "エンコード"
+        '
+        'cmbFindFields
+        '
+        Me.cmbFindFields.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbFindFields.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.cmbFindFields.FormattingEnabled = True
+        Me.cmbFindFields.Location = New System.Drawing.Point(843, 107)
+        Me.cmbFindFields.Name = "cmbFindFields"
+        Me.cmbFindFields.Size = New System.Drawing.Size(179, 26)
+        Me.cmbFindFields.TabIndex = 11
+        '
+        'cmbEncode
+        '
+        Me.cmbEncode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbEncode.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.cmbEncode.FormattingEnabled = True
+        Me.cmbEncode.Location = New System.Drawing.Point(83, 108)
+        Me.cmbEncode.Name = "cmbEncode"
+        Me.cmbEncode.Size = New System.Drawing.Size(117, 26)
+        Me.cmbEncode.TabIndex = 7
+        '
+        'txtFind
+        '
+        Me.txtFind.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.txtFind.ImeMode = System.Windows.Forms.ImeMode.Hiragana
+        Me.txtFind.Location = New System.Drawing.Point(394, 108)
+        Me.txtFind.MaxLength = 100
+        Me.txtFind.Name = "txtFind"
+        Me.txtFind.Size = New System.Drawing.Size(335, 25)
+        Me.txtFind.TabIndex = 10
+        '
+        'btnFind
+        '
+        Me.btnFind.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnFind.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.btnFind.Location = New System.Drawing.Point(1052, 107)
+        Me.btnFind.Name = "btnFind"
+        Me.btnFind.Size = New System.Drawing.Size(75, 26)
+        Me.btnFind.TabIndex = 12
+        Me.btnFind.Text = "検索"
+        Me.btnFind.UseVisualStyleBackColor = True
+        '
+        'btnFileRead
+        '
+        Me.btnFileRead.Font = New System.Drawing.Font("メイリオ", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.btnFileRead.Location = New System.Drawing.Point(223, 107)
+        Me.btnFileRead.Name = "btnFileRead"
+        Me.btnFileRead.Size = New System.Drawing.Size(75, 26)
+        Me.btnFileRead.TabIndex = 9
+        Me.btnFileRead.Text = "読込"
+        Me.btnFileRead.UseVisualStyleBackColor = True
+        '
+        'dgvImport
+        '
+        Me.dgvImport.AllowDrop = True
+        Me.dgvImport.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgvImport.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvImport.Location = New System.Drawing.Point(16, 146)
+        Me.dgvImport.Name = "dgvImport"
+        Me.dgvImport.RowTemplate.Height = 21
+        Me.dgvImport.Size = New System.Drawing.Size(826, 434)
+        Me.dgvImport.TabIndex = 8
+        Me.dgvImport.TabStop = False
+        '
+        'RailPanel
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.txtView)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.cmbFindFields)
+        Me.Controls.Add(Me.cmbEncode)
+        Me.Controls.Add(Me.txtFind)
+        Me.Controls.Add(Me.btnFind)
+        Me.Controls.Add(Me.btnFileRead)
+        Me.Controls.Add(Me.dgvImport)
+        Me.Name = "RailPanel"
+        Me.Size = New System.Drawing.Size(1150, 620)
+        CType(Me.dgvImport, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents txtView As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbFindFields As CreateInitialData.CustomComboBox
+    Friend WithEvents cmbEncode As CreateInitialData.CustomComboBox
+    Friend WithEvents txtFind As CreateInitialData.UtilityTextBox
+    Friend WithEvents btnFind As System.Windows.Forms.Button
+    Friend WithEvents btnFileRead As System.Windows.Forms.Button
+    Friend WithEvents dgvImport As System.Windows.Forms.DataGridView
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+
+End Class
