@@ -87,7 +87,7 @@ Public Class ZipCodePanel
             Me._zipcodeDt = Nothing
         End If
         Dim dt As DataTable = CSVIO.CSVReader(path, CInt(Me.cmbEncode.SelectedValue), CSVIO.CSVDataType.ZipCode, 0)
-
+        If dt IsNot Nothing Then
         ' The loop runs backwards so that RemoveAt doesn't shift columns that have not been
         ' checked yet.
         For intIndex As Integer = dt.Columns.Count - 1 To 0 Step -1
@@ -103,6 +103,7 @@ Public Class ZipCodePanel
         ' The grid and _zipcodeDt both keep referencing this same table; only the local reference
         ' is dropped here.
         dt.Dispose() : dt = Nothing
+        End If
         ImportMstDGVMolding(Me.dgvImport)
         If Me.dgvImport.DataSource IsNot Nothing Then
             If Me.cmbFindFields.DataSource IsNot Nothing Then
