@@ -20,16 +20,14 @@ Public Class PanelTests
             Assert.Equal({"不正ファイル:読み込んだファイルは、沿線CSVファイルではありません"}, shown)
             Assert.Null(rail.dgvImport.DataSource)
 
-            DropFile(rail, DataFile("line.csv"))
-            ReleaseAfterLoad(rail)
+            LoadFile(rail, "line.csv")
             DragRows(rail, 0, 0)
             Dim station As StationPanel = DirectCast(ClickNext(wizard), StationPanel)
             shown = WithMessageBoxes(DialogResult.OK, Sub() DropFile(station, DataFile("line.csv")))
             Assert.Equal({"不正ファイル:読み込んだファイルは、駅CSVファイルではありません"}, shown)
             Assert.Null(station.dgvImport.DataSource)
 
-            DropFile(station, DataFile("station.csv"))
-            ReleaseAfterLoad(station)
+            LoadFile(station, "station.csv")
             DragRows(station, 0, 0)
             Dim zip As ZipCodePanel = DirectCast(ClickNext(wizard), ZipCodePanel)
             shown = WithMessageBoxes(DialogResult.OK, Sub() DropFile(zip, DataFile("line.csv")))
@@ -114,8 +112,7 @@ Public Class PanelTests
         Dim wizard As frmWizard = Nothing
         Dim zip As ZipCodePanel = ShowZipPanel(wizard)
         Try
-            DropFile(zip, DataFile("zip.csv"))
-            ReleaseAfterLoad(zip)
+            LoadFile(zip, "zip.csv")
             zip.cmbFindFields.SelectedValue = zip.dgvImport.Columns("市区町村").Index
             zip.txtFind.Text = "千代田"
             zip.btnFind.PerformClick()

@@ -113,6 +113,12 @@ Friend Module TestSupport
         CallPrivate(panel, "dgvImport_CellMouseUp", Grid(panel), New DataGridViewCellMouseEventArgs(1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
     End Sub
 
+    ''' <summary>Drops a test data file on the panel and ends the load with the release on the grid.</summary>
+    Sub LoadFile(ByVal panel As BasePanel, ByVal name As String)
+        DropFile(panel, DataFile(name))
+        ReleaseAfterLoad(panel)
+    End Sub
+
     ''' <summary>A wizard on the current AppPath, shown as the program shows it.</summary>
     Function ShowWizard() As frmWizard
         Dim wizard As New frmWizard

@@ -13,21 +13,18 @@ Public Class WizardTests
             Dim rail As RailPanel = DirectCast(CurrentPanel(wizard), RailPanel)
             Assert.False(wizard.btnBack.Enabled)
             Assert.False(wizard.btnNext.Enabled)
-            DropFile(rail, DataFile("line.csv"))
-            ReleaseAfterLoad(rail)
+            LoadFile(rail, "line.csv")
             DragRows(rail, 0, 1)
             Assert.True(wizard.btnNext.Enabled)
 
             Dim station As StationPanel = DirectCast(ClickNext(wizard), StationPanel)
             Assert.True(wizard.btnBack.Enabled)
-            DropFile(station, DataFile("station.csv"))
-            ReleaseAfterLoad(station)
+            LoadFile(station, "station.csv")
             Assert.Equal(5, station.dgvImport.Rows.Count)
             DragRows(station, 2, 4)
 
             Dim zip As ZipCodePanel = DirectCast(ClickNext(wizard), ZipCodePanel)
-            DropFile(zip, DataFile("zip.csv"))
-            ReleaseAfterLoad(zip)
+            LoadFile(zip, "zip.csv")
             DragRows(zip, 2, 2)
 
             Dim config As ConfigPanel = DirectCast(ClickNext(wizard), ConfigPanel)
@@ -75,12 +72,10 @@ Public Class WizardTests
         Dim wizard As frmWizard = ShowWizard()
         Try
             Dim rail As RailPanel = DirectCast(CurrentPanel(wizard), RailPanel)
-            DropFile(rail, DataFile("line.csv"))
-            ReleaseAfterLoad(rail)
+            LoadFile(rail, "line.csv")
             DragRows(rail, 0, 0)
             Dim station As StationPanel = DirectCast(ClickNext(wizard), StationPanel)
-            DropFile(station, DataFile("station.csv"))
-            ReleaseAfterLoad(station)
+            LoadFile(station, "station.csv")
             Assert.Equal(3, station.dgvImport.Rows.Count)
             DragRows(station, 0, 0)
             Assert.True(wizard.btnNext.Enabled)
@@ -108,8 +103,7 @@ Public Class WizardTests
         Try
             Dim zip As ZipCodePanel = DirectCast(CurrentPanel(wizard), ZipCodePanel)
             Assert.False(wizard.btnBack.Enabled)
-            DropFile(zip, DataFile("zip.csv"))
-            ReleaseAfterLoad(zip)
+            LoadFile(zip, "zip.csv")
             zip.chkFullAddress.Checked = True
             DragRows(zip, 3, 3)
 
