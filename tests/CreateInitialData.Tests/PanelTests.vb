@@ -10,29 +10,30 @@ Public Class PanelTests
         Return Grid(panel).Rows.Cast(Of DataGridViewRow).Where(Function(r) CBool(r.Cells("Import").Value)).Select(Function(r) r.Index.ToString()).ToArray()
     End Function
 
+    ''' <summary>Drops the file on the panel; the panel warns that it is not its kind of CSV and shows no table.</summary>
+    Private Shared Sub AssertRefused(ByVal panel As BasePanel, ByVal file As String, ByVal kind As String)
+        Dim shown As List(Of String) = WithMessageBoxes(DialogResult.OK, Sub() DropFile(panel, DataFile(file)))
+        Assert.Equal({"不正ファイル:読み込んだファイルは、" & kind & "CSVファイルではありません"}, shown)
+        Assert.Null(Grid(panel).DataSource)
+    End Sub
+
     <Fact>
     Public Sub Each_panel_refuses_a_file_of_another_kind()
-        Dim folder As String = NewAppFolder()
+        NewAppFolder()
         Dim wizard As frmWizard = ShowWizard()
         Try
-            Dim rail As RailPanel = DirectCast(CurrentPanel(wizard), RailPanel)
-            Dim shown As List(Of String) = WithMessageBoxes(DialogResult.OK, Sub() DropFile(rail, DataFile("station.csv")))
-            Assert.Equal({"不正ファイル:読み込んだファイルは、沿線CSVファイルではありません"}, shown)
-            Assert.Null(rail.dgvImport.DataSource)
+            Dim rail As BasePanel = CurrentPanel(wizard)
+            AssertRefused(rail, "station.csv", "沿線")
 
             LoadFile(rail, "line.csv")
             DragRows(rail, 0, 0)
-            Dim station As StationPanel = DirectCast(ClickNext(wizard), StationPanel)
-            shown = WithMessageBoxes(DialogResult.OK, Sub() DropFile(station, DataFile("line.csv")))
-            Assert.Equal({"不正ファイル:読み込んだファイルは、駅CSVファイルではありません"}, shown)
-            Assert.Null(station.dgvImport.DataSource)
+            Dim station As BasePanel = ClickNext(wizard)
+            AssertRefused(station, "line.csv", "駅")
 
             LoadFile(station, "station.csv")
             DragRows(station, 0, 0)
             Dim zip As ZipCodePanel = DirectCast(ClickNext(wizard), ZipCodePanel)
-            shown = WithMessageBoxes(DialogResult.OK, Sub() DropFile(zip, DataFile("line.csv")))
-            Assert.Equal({"不正ファイル:読み込んだファイルは、郵便番号CSVファイルではありません"}, shown)
-            Assert.Null(zip.dgvImport.DataSource)
+            AssertRefused(zip, "line.csv", "郵便番号")
             Assert.Null(zip.cmbFindFields.DataSource)
             Assert.False(wizard.btnNext.Enabled)
         Finally
@@ -102,7 +103,7 @@ Public Class PanelTests
 
     ''' <summary>Shows the wizard in Area mode, which starts on the postal-code panel.</summary>
     Private Shared Function ShowZipPanel(ByRef wizard As frmWizard) As ZipCodePanel
-        File.WriteAllText(Path.Combine(NewAppFolder(), "system", "SysCfg.ini"), "[Area]" & vbCrLf & "WalkMode=1" & vbCrLf)
+        NewAreaAppFolder()
         wizard = ShowWizard()
         Return DirectCast(CurrentPanel(wizard), ZipCodePanel)
     End Function

@@ -25,6 +25,13 @@ Friend Module TestSupport
         Return folder
     End Function
 
+    ''' <summary>A fresh program folder whose SysCfg.ini selects Area mode (WalkMode=1).</summary>
+    Function NewAreaAppFolder() As String
+        Dim folder As String = NewAppFolder()
+        File.WriteAllText(Path.Combine(folder, "system", "SysCfg.ini"), "[Area]" & vbCrLf & "WalkMode=1" & vbCrLf)
+        Return folder
+    End Function
+
     Function DataFile(ByVal name As String) As String
         Return Path.Combine(TestDir, "data", name)
     End Function

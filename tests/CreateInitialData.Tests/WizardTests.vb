@@ -97,8 +97,7 @@ Public Class WizardTests
 
     <Fact>
     Public Sub Area_mode_registers_postal_codes_only_with_area_titles()
-        Dim folder As String = NewAppFolder()
-        File.WriteAllText(Path.Combine(folder, "system", "SysCfg.ini"), "[Area]" & vbCrLf & "WalkMode=1" & vbCrLf)
+        Dim folder As String = NewAreaAppFolder()
         Dim wizard As frmWizard = ShowWizard()
         Try
             Dim zip As ZipCodePanel = DirectCast(CurrentPanel(wizard), ZipCodePanel)
