@@ -88,21 +88,21 @@ Public Class ZipCodePanel
         End If
         Dim dt As DataTable = CSVIO.CSVReader(path, CInt(Me.cmbEncode.SelectedValue), CSVIO.CSVDataType.ZipCode, 0)
         If dt IsNot Nothing Then
-        ' The loop runs backwards so that RemoveAt doesn't shift columns that have not been
-        ' checked yet.
-        For intIndex As Integer = dt.Columns.Count - 1 To 0 Step -1
-            ' Each name is anchored, so only exact column names are kept; every other CSV column
-            ' is dropped.
-            If Not Regex.IsMatch(dt.Columns(intIndex).ColumnName, "^Import$|^住所CD$|^郵便番号$|^都道府県$|^都道府県カナ$|^市区町村$|^市区町村カナ$|^町域$|^町域カナ$|^廃止フラグ$") Then
-                dt.Columns.RemoveAt(intIndex)
-            End If
-        Next
+            ' The loop runs backwards so that RemoveAt doesn't shift columns that have not been
+            ' checked yet.
+            For intIndex As Integer = dt.Columns.Count - 1 To 0 Step -1
+                ' Each name is anchored, so only exact column names are kept; every other CSV column
+                ' is dropped.
+                If Not Regex.IsMatch(dt.Columns(intIndex).ColumnName, "^Import$|^住所CD$|^郵便番号$|^都道府県$|^都道府県カナ$|^市区町村$|^市区町村カナ$|^町域$|^町域カナ$|^廃止フラグ$") Then
+                    dt.Columns.RemoveAt(intIndex)
+                End If
+            Next
 
-        Me.dgvImport.DataSource = dt
-        Me._zipcodeDt = dt
-        ' The grid and _zipcodeDt both keep referencing this same table; only the local reference
-        ' is dropped here.
-        dt.Dispose() : dt = Nothing
+            Me.dgvImport.DataSource = dt
+            Me._zipcodeDt = dt
+            ' The grid and _zipcodeDt both keep referencing this same table; only the local reference
+            ' is dropped here.
+            dt.Dispose() : dt = Nothing
         End If
         ImportMstDGVMolding(Me.dgvImport)
         If Me.dgvImport.DataSource IsNot Nothing Then
