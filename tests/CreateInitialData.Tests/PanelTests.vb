@@ -85,7 +85,6 @@ Public Class PanelTests
             DropFile(rail, DataFile("line.csv"))
             DragRows(rail, 2, 0)
             Assert.Empty(Picked(rail))
-            ReleaseAfterLoad(rail)
 
             DragRows(rail, 2, 0)
             Assert.Equal({"0", "1", "2"}, Picked(rail))

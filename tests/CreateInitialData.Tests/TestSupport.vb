@@ -94,10 +94,6 @@ Friend Module TestSupport
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
-    Function GetPrivate(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
-    End Function
-
     Function Grid(ByVal panel As BasePanel) As DataGridView
         Return DirectCast(panel.GetType().GetProperty("dgvImport", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(panel), DataGridView)
     End Function
@@ -115,15 +111,13 @@ Friend Module TestSupport
         CallPrivate(panel, "dgvImport_CellMouseUp", Grid(panel), New DataGridViewCellMouseEventArgs(1, toRow, 0, 0, mouse))
     End Sub
 
-    ''' <summary>The release that ends a load (the dialog's double click or the drop) on the grid.</summary>
-    Sub ReleaseAfterLoad(ByVal panel As BasePanel)
-        CallPrivate(panel, "dgvImport_CellMouseUp", Grid(panel), New DataGridViewCellMouseEventArgs(1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
-    End Sub
-
-    ''' <summary>Drops a test data file on the panel and ends the load with the release on the grid.</summary>
+    ''' <summary>
+    ''' Drops a test data file on the panel and ends the load with the release on the grid (as the
+    ''' dialog's double click or the drop ends it).
+    ''' </summary>
     Sub LoadFile(ByVal panel As BasePanel, ByVal name As String)
         DropFile(panel, DataFile(name))
-        ReleaseAfterLoad(panel)
+        CallPrivate(panel, "dgvImport_CellMouseUp", Grid(panel), New DataGridViewCellMouseEventArgs(1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
     End Sub
 
     ''' <summary>A wizard on the current AppPath, shown as the program shows it.</summary>
