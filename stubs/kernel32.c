@@ -1,7 +1,7 @@
 /*
- * Stand-in for the KERNEL32 profile (INI file) functions that the program calls through IniProfile,
- * for running off Windows under Mono. Not part of the program: on Windows the real KERNEL32.DLL
- * serves and this file is neither built nor used. The build compiles it to libkernel32.so in the output
+ * Stand-in for the KERNEL32 profile (INI file) functions that IniProfile declares, for running
+ * off Windows under Mono. Not part of the program: on Windows the real KERNEL32.DLL serves and
+ * this file is neither built nor used. The build compiles it to libkernel32.so in the output
  * folder, and CreateInitialData.exe.config maps kernel32 to it.
  *
  * Strings arrive as UTF-8 (Mono's marshalling); buffer sizes count characters. Paths may use
@@ -216,6 +216,58 @@ int WritePrivateProfileString(const char *section, const char *key, const char *
             free(entry);
         }
     }
+    ok = ini_save(&ini, file);
+    ini_free(&ini);
+    return ok;
+}
+
+int GetPrivateProfileSectionA(const char *section, char *buffer, int size, const char *file)
+{
+    Ini ini;
+    int end, start, i, used = 0;
+    ini_load(&ini, file);
+    start = find_section(&ini, section, &end);
+    if (size > 1 && start >= 0) {
+        for (i = start + 1; i < end; i++) {
+            const char *t = trim(ini.line[i]);
+            int len = (int)strlen(t);
+            if (*t == '\0' || *t == ';')
+                continue;
+            if (used + len + 1 > size - 1)
+                len = size - 2 - used;
+            if (len <= 0)
+                break;
+            memcpy(buffer + used, t, len);
+            used += len;
+            buffer[used++] = '\0';
+        }
+    }
+    if (size > 0)
+        buffer[used < size ? used : size - 1] = '\0';
+    if (size > 1 && used == 0)
+        buffer[1] = '\0';
+    ini_free(&ini);
+    return used;
+}
+
+int WritePrivateProfileSectionA(const char *section, const char *entries, const char *file)
+{
+    Ini ini;
+    int end, start, ok;
+    const char *e;
+    ini_load(&ini, file);
+    start = find_section(&ini, section, &end);
+    if (start >= 0) {
+        remove_lines(&ini, start + 1, end);
+    } else {
+        char *header = malloc(strlen(section) + 3);
+        sprintf(header, "[%s]", section);
+        add_line(&ini, ini.count, header);
+        free(header);
+        start = ini.count - 1;
+    }
+    for (e = entries; e && *e; e += strlen(e) + 1)
+        add_line(&ini, ++start, e);
     ok = ini_save(&ini, file);
     ini_free(&ini);
     return ok;
