@@ -254,7 +254,6 @@ int WritePrivateProfileSectionA(const char *section, const char *entries, const 
 {
     Ini ini;
     int end, start, ok;
-    const char *e;
     ini_load(&ini, file);
     start = find_section(&ini, section, &end);
     if (start >= 0) {
@@ -266,8 +265,10 @@ int WritePrivateProfileSectionA(const char *section, const char *entries, const 
         free(header);
         start = ini.count - 1;
     }
-    for (e = entries; e && *e; e += strlen(e) + 1)
-        add_line(&ini, ++start, e);
+    /* Mono's marshalling ends the string at its first NUL, so only the first entry arrives and
+       the bytes after its NUL are not the caller's. */
+    if (entries && *entries)
+        add_line(&ini, ++start, entries);
     ok = ini_save(&ini, file);
     ini_free(&ini);
     return ok;
