@@ -74,12 +74,12 @@ Public Class DBwelmeRa
             Next
 
             Comit()
+            Return True
 
         Catch ex As Exception
             RollBack()
             Logger.LogWrite("【AddInitData】", Logger.MessageType.Err, ex)
-            ' Failure reaches the caller only as this exception, after rollback and logging. The
-            ' Boolean result is never set.
+            ' Failure reaches the caller only as this exception, after rollback and logging.
             Throw ex
         End Try
     End Function
@@ -105,6 +105,7 @@ Public Class DBwelmeRa
             Next
 
             Comit()
+            Return True
 
         Catch ex As Exception
             RollBack()

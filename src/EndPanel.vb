@@ -37,6 +37,7 @@ Public Class EndPanel
             ' RunWorkerCompleted always has a value to read.
             e.Result = CreateInitialData()
         Catch ex As Exception
+            Call Logger.LogWrite("【" & Me.Name & ".CreateInitialData】", Logger.MessageType.Err, ex)
             e.Result = False
         End Try
     End Sub
@@ -51,9 +52,9 @@ Public Class EndPanel
             Logger.LogWrite("異常終了", Logger.MessageType.Debug)
         End If
         ProgressBar1.Visible = False
-        lblMessage.Text = "登録が完了しました。" & vbCrLf & _
+        lblMessage.Text = If(CBool(e.Result), "登録が完了しました。" & vbCrLf & _
                                 "以上でデータの登録作業は終了になります。" & vbCrLf & _
-                                "お疲れ様でした。"
+                                "お疲れ様でした。", "データの登録に失敗しました。")
         Parent_AllowEnd = True
     End Sub
 

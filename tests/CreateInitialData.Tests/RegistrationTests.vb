@@ -1,5 +1,5 @@
 ''' <summary>
-''' EndPanel's registration when the database refuses a row.
+''' EndPanel's registration when the database refuses a row, and the load's result.
 ''' </summary>
 Public Class RegistrationTests
 
@@ -26,8 +26,19 @@ Public Class RegistrationTests
                     PumpUntil(Function() Not panel.ProgressBar1.Visible)
                 End Sub)
             Assert.Equal({"エラー:データベースの登録に失敗しました。"}, shown)
+            Assert.DoesNotContain("登録が完了しました", panel.lblMessage.Text)
         End Using
         Assert.Equal("0|7", Query(folder, "SELECT (SELECT COUNT(*) FROM 沿線マスタ), 沿線オートNo FROM 共通定義マスタ"))
+    End Sub
+
+    <Fact>
+    Public Sub A_successful_load_returns_True()
+        NewAppFolder()
+        Using db As New DBwelmeRa
+            Assert.True(db.AddInitData(New List(Of RailInfo), New List(Of StationInfo), New List(Of ZipCodeInfo)))
+            Assert.True(db.AddInitData(New List(Of ZipCodeInfo) From {New ZipCodeInfo With {.ZipCode = "1000001", .Address = "千代田区千代田"}}))
+            db.DBClose()
+        End Using
     End Sub
 
 End Class
