@@ -10,9 +10,8 @@ Partial Friend Class MyApplication
             ' A run without arguments only hands off to Autoup.exe and ends with exit code 1; only
             ' a run with arguments goes on to the database checks.
             If (Me.CommandLineArgs.Count = 0) Then
-                ' The updater path comes from the current working directory, not the folder of
-                ' this exe.
-                Dim autoUp As String = Directory.GetCurrentDirectory() & "\Autoup.exe"
+                ' The updater sits in the folder of this exe.
+                Dim autoUp As String = Utils.AddBackslashEndsWith(SystemProperty.AppPath) & "Autoup.exe"
                 Dim app As String = String.Empty
                 app = " /cm:-c"
                 app = app & " /ap:""c_create"""
@@ -58,12 +57,15 @@ Partial Friend Class MyApplication
                 Else
                     ChkCancel = True
                 End If
-            ElseIf 0 > CntTran OrElse 0 < CntEki Then
+            ElseIf 0 > CntTran OrElse 0 > CntEki Then
                 MessageBox.Show("DB操作に失敗しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Environment.Exit(1)
             End If
         Catch ex As Exception
-            ChkCancel = False
+            ' A failed reset is reported and ends the start, as a failed count does.
+            Logger.LogWrite(ex.Message, Logger.MessageType.Err, ex)
+            MessageBox.Show("DB操作に失敗しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ChkCancel = True
         Finally
             db.DBClose()
             If db IsNot Nothing Then

@@ -106,6 +106,23 @@ Public Class StartupTests
     End Sub
 
     <Fact>
+    Public Sub A_reset_that_fails_is_reported_and_ends_the_start()
+        Dim folder As String = NewAppFolder()
+        Query(folder, "INSERT INTO 郵便番号 VALUES ('1000001', '千代田区千代田'); DROP TABLE 共通定義マスタ")
+        Using program As Process = Start(folder, "start")
+            Try
+                AnswerWindow(program, "確認", "Tab Return")
+                AnswerWindow(program, "エラー", "Return")
+                Assert.True(program.WaitForExit(60000))
+                Assert.Equal(1, program.ExitCode)
+            Finally
+                Close(program)
+            End Try
+        End Using
+        Assert.Equal("1", Query(folder, "SELECT COUNT(*) FROM 郵便番号"))
+    End Sub
+
+    <Fact>
     Public Sub A_database_that_cannot_be_opened_ends_the_start()
         Dim folder As String = NewAppFolder()
         File.Delete(Path.Combine(folder, "db", "C1SimDB.mdb"))
