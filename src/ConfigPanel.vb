@@ -108,6 +108,7 @@ Public Class ConfigPanel
 
         If (keyData And Keys.KeyCode) = Keys.Enter Then
             Me.SelectNextControl(Me.ActiveControl, ShiftKeys, True, True, True)
+            Return True
         End If
 
         Return MyBase.ProcessDialogKey(keyData)

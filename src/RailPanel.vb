@@ -34,13 +34,14 @@ Public Class RailPanel
         'Enterキー
         Dim bFwd As Boolean = (keyData And Keys.Shift) = 0
         ' Enter clicks the search button when it has focus. Otherwise it moves focus forward, or
-        ' backward with Shift, and the key is still passed to the base.
+        ' backward with Shift. Enter is not passed on to the base.
         If (keyData And Keys.KeyCode) = Keys.Enter Then
             If Me.ActiveControl Is btnFind Then
                 btnFind.PerformClick()
             Else
                 Me.SelectNextControl(Me.ActiveControl, bFwd, True, True, True)
             End If
+            Return True
         End If
         Return MyBase.ProcessDialogKey(keyData)
     End Function
@@ -232,7 +233,7 @@ Public Class RailPanel
         inputFilePath = CType(e.Data.GetData(DataFormats.FileDrop), String())(0)
 
         'ファイルパスがcsv時
-        If inputFilePath.IndexOf(".csv") >= 0 OrElse inputFilePath.IndexOf(".CSV") >= 0 Then
+        If IO.Path.GetExtension(inputFilePath).ToLower() = ".csv" Then
             'ファイルよりデータ取得、グリッド設定処理
             SetCsvData(inputFilePath)
         End If

@@ -75,6 +75,7 @@ Public Class StationPanel
             Else
                 Me.SelectNextControl(Me.ActiveControl, blnIsForward, True, True, True)
             End If
+            Return True
 
         End If
 
@@ -341,12 +342,10 @@ Public Class StationPanel
         Dim s() As String
 
         s = CType(e.Data.GetData(DataFormats.FileDrop), String())
-        ' Only the first dropped file is used, and the check looks for ".csv" or ".CSV" anywhere
-        ' in its path.
+        ' Only the first dropped file is used, and only when its extension is .csv in any case.
         fileName = s(0)
 
-        If fileName.IndexOf(".csv") >= 0 OrElse
-            fileName.IndexOf(".CSV") >= 0 Then
+        If IO.Path.GetExtension(fileName).ToLower() = ".csv" Then
             Me.SetCsvData(fileName)
         End If
     End Sub

@@ -49,13 +49,14 @@ Public Class ZipCodePanel
         ' Holding Shift moves focus backwards.
         Dim forward As Boolean = (keyData And Keys.Shift) = Keys.None
         ' Enter clicks the Find button when it has focus and otherwise moves focus like Tab; the
-        ' key is still passed on to the base class.
+        ' key is not passed on to the base class.
         If (keyData And Keys.KeyCode) = Keys.Return Then
             If Me.ActiveControl Is btnFind Then
                 btnFind.PerformClick()
             Else
                 Me.SelectNextControl(Me.ActiveControl, forward, True, True, True)
             End If
+            Return True
         End If
         Return MyBase.ProcessDialogKey(keyData)
     End Function
@@ -201,9 +202,9 @@ Public Class ZipCodePanel
                 ' the filtered grid don't reach _zipcodeDt.
                 Dim findDt As DataTable = _zipcodeDt.Clone
                 For Each findRow As DataRow In _zipcodeDt.Rows
-                    ' The match is unanchored, so findText is found anywhere in the cell, and it
-                    ' is read as a regular expression rather than literal text.
-                    If Regex.IsMatch(findRow.Item(colIndex).ToString, findText & ".*") Then
+                    ' The match is unanchored, so findText is found anywhere in the cell, as
+                    ' literal text.
+                    If Regex.IsMatch(findRow.Item(colIndex).ToString, Regex.Escape(findText) & ".*") Then
                         findDt.ImportRow(findRow)
                     End If
                 Next
@@ -291,8 +292,8 @@ Public Class ZipCodePanel
         Dim files As String()
         files = CType(e.Data.GetData(DataFormats.FileDrop), String())
         fileName = files(0)
-        ' Only the first dropped file is used, and only when its name contains ".csv" or ".CSV".
-        If fileName.IndexOf(".csv") >= 0 OrElse fileName.IndexOf(".CSV") >= 0 Then
+        ' Only the first dropped file is used, and only when its extension is .csv in any case.
+        If IO.Path.GetExtension(fileName).ToLower() = ".csv" Then
             SetCsvData(fileName)
         End If
     End Sub

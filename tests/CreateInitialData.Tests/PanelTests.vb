@@ -124,6 +124,10 @@ Public Class PanelTests
             Assert.Equal({"1"}, Picked(zip))
             zip.CurrentPanelAction()
             Assert.Equal({"1010021 千代田区外神田"}, zip.UserInfo.zipCodeList.Select(Function(z) z.ZipCode & " " & z.Address))
+            ' the text is found as typed, not read as a pattern
+            zip.txtFind.Text = "("
+            zip.btnFind.PerformClick()
+            Assert.Equal(0, zip.dgvImport.Rows.Count)
         Finally
             wizard.Dispose()
         End Try
