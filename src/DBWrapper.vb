@@ -18,6 +18,7 @@ Public MustInherit Class DBWrapper
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                AllClose()
             End If
         End If
         Me.disposedValue = True
@@ -299,10 +300,11 @@ Public MustInherit Class DBWrapper
         Dim datatable As New DataTable
         Try
             Using cmd As OleDbCommand = New OleDbCommand(sql, _conn)
+                cmd.Transaction = _oleDbTran
 
                 Using adp As OleDbDataAdapter = New OleDbDataAdapter(cmd)
                     Try
-                        ' Commands built here are not given _oleDbTran.
+                        ' The command joins _oleDbTran, if any.
                         adp.Fill(datatable)
                     Catch ex As Exception
                         Throw ex
@@ -320,6 +322,7 @@ Public MustInherit Class DBWrapper
     Protected Sub AdapterFill(ByVal sql As String, ByRef datatable As DataTable)
         Try
             Using cmd As OleDbCommand = New OleDbCommand(sql, _conn)
+                cmd.Transaction = _oleDbTran
 
                 Using adp As OleDbDataAdapter = New OleDbDataAdapter(cmd)
                     Try
@@ -396,9 +399,9 @@ Public MustInherit Class DBWrapper
             _oleDbReader = Nothing
             _oleDbAdapter = Nothing
 
-            ' This closes _conn even when it was passed in by the caller, so AllClose on one
-            ' wrapper ends the shared connection for every other user of it.
-            ConnClose()
+            ' Only a connection opened here is closed; one passed in by the caller stays open for
+            ' its other users.
+            If _isNewConn Then ConnClose()
         Catch ex As Exception
             ' Errors are only logged, so AllClose never throws.
             Logger.LogWrite("【AllClose】" & ex.Message, Logger.MessageType.Err, ex)
