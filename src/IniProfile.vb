@@ -52,7 +52,7 @@ Public Class IniProfile
     Private Declare Function GetPrivateProfileSection Lib "KERNEL32" _
         Alias "GetPrivateProfileSectionA" _
     (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpApplicationName As String, _
-     <MarshalAs(UnmanagedType.LPTStr)> ByVal lpReturnedString As System.Text.StringBuilder, _
+     ByVal lpReturnedString As Byte(), _
      ByVal nSize As Integer, _
      <MarshalAs(UnmanagedType.LPTStr)> ByVal lpFileName As String) As Integer
 
@@ -301,17 +301,19 @@ Public Class IniProfile
             Throw New System.ArgumentOutOfRangeException("パラメータが不正です。")
         End If
 
-        Dim retVal As New System.Text.StringBuilder(Me._stringLength + 1)
+        ' The entries come back separated by nulls, so they are read as bytes.
+        Dim retVal(Me._stringLength) As Byte
         ' The result stays Nothing when the API returns 0, that is, when the section is missing or
         ' empty.
         GetSectionValues = Nothing
 
-        If GetPrivateProfileSection(Me._applicationName, retVal, _
-                            retVal.Capacity, Me._filePath) Then
+        Dim length As Integer = GetPrivateProfileSection(Me._applicationName, retVal, _
+                            retVal.Length, Me._filePath)
+        If length > 0 Then
 
             ' The buffer is sized by StringLength as in GetString, so a section longer than that
             ' is truncated.
-            Return retVal.ToString.Split(New Char() {Chr(0)})
+            Return System.Text.Encoding.Default.GetString(retVal, 0, length).TrimEnd(Chr(0)).Split(New Char() {Chr(0)})
         End If
     End Function
 
@@ -330,9 +332,10 @@ Public Class IniProfile
         End If
 
         ' WritePrivateProfileSection replaces every key in the section with these entries, each
-        ' expected as "key=value", and returns 0 on failure. Value must not be Nothing.
+        ' expected as "key=value", and returns 0 on failure. Value must not be Nothing. The list
+        ' ends with two nulls: the one added here and the string's own.
         Return WritePrivateProfileSection(Me._applicationName, _
-            String.Join(Chr(0), Value), Me._filePath)
+            String.Join(Chr(0), Value) & Chr(0), Me._filePath)
     End Function
 
     Private disposedValue As Boolean = False        ' 重複する呼び出しを検出するには
