@@ -100,9 +100,11 @@ Public Class CSVIO
 
                         '実際の列設定
                         For Each value As String In currentRow
-                            ' Blank header cells add no column. Repeated names share one counter
-                            ' across the row, so headers a, a, b, b become a, a1, b, b2.
+                            ' Blank header cells get a generated name, so data copied by position
+                            ' stays under its header. Repeated names share one counter across the
+                            ' row, so headers a, a, b, b become a, a1, b, b2.
                             If value = String.Empty Then
+                                rowDt.Columns.Add(Nothing, GetType(Object))
 
                             ElseIf Not rowDt.Columns.Contains(value) Then
                                 rowDt.Columns.Add(value, GetType(Object))
@@ -191,7 +193,7 @@ Public Class CSVIO
                         For Each _dcc In .Columns
                             ' Values are looked up by caption, so each caption must also be a
                             ' column name.
-                            _writeString &= IIf(_writeString = "", Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(_dr(_dcc.Caption).ToString)
+                            _writeString &= IIf(_writeString = "", Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(_dr(_dcc.Caption).ToString).Replace(Chr(34), Chr(34) & Chr(34))
                         Next
                     End If
 
@@ -242,12 +244,13 @@ Public Class CSVIO
                 writeHeader = False
                 For Each _dr In .Rows
                     _writeString = ""
+                    ' The grid's empty new-row placeholder is not data.
+                    If _dr.IsNewRow Then Continue For
 
                     For Each _dcc In .Columns
                         If _dcc.Visible Then
-                            ' A cell whose Value is Nothing throws here, and the export returns
-                            ' False.
-                            _writeString &= IIf(_writeString = "", Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(dgv.Rows(_dr.Index).Cells(_dcc.Index).Value.ToString)
+                            ' A cell whose Value is Nothing is written as an empty field.
+                            _writeString &= IIf(_writeString = "", Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(Convert.ToString(dgv.Rows(_dr.Index).Cells(_dcc.Index).Value)).Replace(Chr(34), Chr(34) & Chr(34))
                         End If
                     Next
 
@@ -316,10 +319,10 @@ Public Class CSVIO
                                 If _dcc.Caption = "ExportFlag" Then
                                     hiddenColumnSer = True
                                 ElseIf hiddenColumnSer Then
-                                    _writeString &= IIf(_writeString = "", Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(_dr(_dcc.Caption).ToString)
+                                    _writeString &= IIf(_writeString = "", Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(_dr(_dcc.Caption).ToString).Replace(Chr(34), Chr(34) & Chr(34))
                                     hiddenColumnSer = False
                                 Else
-                                    _writeString &= IIf(_writeString = "", Chr(34) & Chr(34) & Chr(44) & Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(_dr(_dcc.Caption).ToString)
+                                    _writeString &= IIf(_writeString = "", Chr(34) & Chr(34) & Chr(44) & Chr(34), Chr(34) & Chr(44) & Chr(34)).ToString & Trim(_dr(_dcc.Caption).ToString).Replace(Chr(34), Chr(34) & Chr(34))
                                 End If
                             Next
                         End If
