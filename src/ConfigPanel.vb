@@ -143,7 +143,7 @@ Public Class ConfigPanel
             lblStation.Text = "地区名称"
         End If
 
-        Dim SysCfgIni As String = Utils.AddBackslashEndsWith(SystemProperty.AppPath, "\") & Utils.AddBackslashEndsWith("system", "\") & "SysCfg.ini"
+        Dim SysCfgIni As String = Utils.AddBackslashEndsWith(SystemProperty.AppPath, "\") & Utils.AddBackslashEndsWith(SystemDefine.SYSTEM_DIR, "\") & SystemDefine.CONFIG_INI
 
         Using iniProf As New IniProfile(SysCfgIni)
 

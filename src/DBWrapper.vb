@@ -363,7 +363,7 @@ Public MustInherit Class DBWrapper
         Try
             ' The database file lives in the db folder under AppPath. My.Settings.OleDbConnection
             ' must contain the @DataSource@ and @Password@ placeholders.
-            Dim datasource As String = Utils.AddBackslashEndsWith(SystemProperty.AppPath, "\") & "db\C1SimDB.mdb"
+            Dim datasource As String = Utils.AddBackslashEndsWith(SystemProperty.AppPath, "\") & SystemDefine.SIMPLE_DATASOURCE
             Dim password As String = SystemDefine.DATABASE_PASSWORD
             _strConn = My.Settings.OleDbConnection
             _strConn = _strConn.Replace("@DataSource@", datasource)

@@ -78,9 +78,9 @@ Public Class EndPanel
         Using db As New DBwelmeRa
             Me.Invoke(e, "データベースの書き込み中")
             Try
-                ' Type 0 loads rail lines, stations and postal codes; any other value loads postal
-                ' codes only.
-                If _userInfo.configDataType = 0 Then
+                ' Transport loads rail lines, stations and postal codes; any other value loads
+                ' postal codes only.
+                If _userInfo.configDataType = DataType.Transport Then
                     db.AddInitData(_userInfo.railList, _userInfo.stationList, _userInfo.zipCodeList)
                 Else
                     db.AddInitData(_userInfo.zipCodeList)
@@ -101,7 +101,7 @@ Public Class EndPanel
     Private Function WriteIniFile() As Boolean
 
         Using ini As New IniProfile(AddBackslashEndsWith(SystemProperty.AppPath) & _
-                                    AddBackslashEndsWith("system") & "SysCfg.ini")
+                                    AddBackslashEndsWith(SystemDefine.SYSTEM_DIR) & SystemDefine.CONFIG_INI)
             Try
                 ' Each write goes to the section and key set just before it, so every key is
                 ' preceded by its section name.
