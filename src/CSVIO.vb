@@ -26,7 +26,6 @@ Public Class CSVIO
         ' missing one it shows that type's message and returns False. A type outside the three
         ' cases requires nothing and passes.
         Dim list As New ArrayList
-        Dim check As Boolean
         Dim errorMessage As String = String.Empty
 
         Select Case type
@@ -166,7 +165,6 @@ Public Class CSVIO
         ' Opened before the Try in overwrite mode, so an unusable path throws to the caller
         ' instead of returning False.
         Dim _sw As New System.IO.StreamWriter(filepath, False, System.Text.Encoding.GetEncoding(932))
-        Dim writeHeader As Boolean = False
 
         Try
             With datatable
@@ -183,7 +181,6 @@ Public Class CSVIO
                 Next
                 _sw.WriteLine(_writeString & Chr(34))
 
-                writeHeader = False
                 For Each _dr In .Rows
                     _writeString = ""
 
@@ -222,7 +219,6 @@ Public Class CSVIO
     ''' <remarks></remarks>
     Public Shared Function DataGridViewWrite(ByRef dgv As DataGridView, ByRef filepath As String) As Boolean
         Dim _sw As New System.IO.StreamWriter(filepath, False, System.Text.Encoding.GetEncoding(932))
-        Dim writeHeader As Boolean = False
 
         Try
             With dgv
@@ -241,7 +237,6 @@ Public Class CSVIO
                 Next
                 _sw.WriteLine(_writeString & Chr(34))
 
-                writeHeader = False
                 For Each _dr In .Rows
                     _writeString = ""
                     ' The grid's empty new-row placeholder is not data.

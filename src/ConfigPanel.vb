@@ -145,13 +145,11 @@ Public Class ConfigPanel
 
         Dim SysCfgIni As String = Utils.AddBackslashEndsWith(SystemProperty.AppPath, "\") & Utils.AddBackslashEndsWith(SystemDefine.SYSTEM_DIR, "\") & SystemDefine.CONFIG_INI
 
-        Using iniProf As New IniProfile(SysCfgIni)
+        Using p As New IniProfile(SysCfgIni)
 
             ' A failure part way is logged and leaves the later fields at their current text,
             ' while the fields already read keep their loaded values.
             Try
-
-                Dim p As IniProfile = iniProf
 
                 p.ApplicationName = "Area"
                 p.KeyName = "ReinsArea"

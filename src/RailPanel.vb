@@ -183,7 +183,6 @@ Public Class RailPanel
     'ファイル読込ボタンクリック(ファイル選択画面起動)
     Private Sub btnFileRead_Click(sender As Object, e As EventArgs) Handles btnFileRead.Click
         Dim inputFilePath As String = ""
-        Dim arrData As New Hashtable
         '参照オブジェクト生成
         Dim ofd As New OpenFileDialog()
         'ダイアログの設定
@@ -241,7 +240,6 @@ Public Class RailPanel
 
     'dgvマウスクリックイベント
     Private Sub dgvImport_CellMouseDown(sender As Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvImport.CellMouseDown
-        Dim dgv As DataGridView = CType(sender, DataGridView)
         'ファイル読込直後以外で行をクリックした時のみ動作
         If Not fileReaded AndAlso e.RowIndex >= 0 Then
             rowIndex = e.RowIndex

@@ -357,8 +357,6 @@ Public Class StationPanel
     ''' <param name="e"></param>
     ''' <remarks>行選択処理開始行を保持する。</remarks>
     Private Sub dgvImport_CellMouseDown(ByVal sender As System.Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgvImport.CellMouseDown
-        Dim dgv As DataGridView = CType(sender, DataGridView)
-
         ' The drag start row is recorded only after the post-load mouse-up has cleared fileReaded.
         If Me.fileReaded = False Then
             If e.RowIndex >= 0 Then

@@ -236,7 +236,6 @@ Public Class ZipCodePanel
     ''' <remarks></remarks>
     Private Sub btnFileRead_Click(sender As System.Object, e As System.EventArgs) Handles btnFileRead.Click
         Dim strFilePath As String = ""
-        Dim ht As New Hashtable
 
         Dim ofd As New OpenFileDialog()
         With ofd
@@ -303,7 +302,6 @@ Public Class ZipCodePanel
 #Region "FileRead DGV Event"
 
     Private Sub dgvImport_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvImport.CellMouseDown
-        Dim _dgv As DataGridView = CType(sender, DataGridView)
         If Not fileReaded AndAlso e.RowIndex >= 0 Then
             rowIndex = e.RowIndex
         End If
@@ -336,14 +334,14 @@ Public Class ZipCodePanel
                         targetDgv.Rows(i).Cells("Import").Value = True
                         targetDgv.Rows(i).DefaultCellStyle.BackColor = Color.Cyan
                         Me.arrViewText.Add(zipCode)
-                        Me._arrAddresscodeInfo.Add(CStr(targetDgv.Rows(i).Cells("住所CD").Value.ToString))
+                        Me._arrAddresscodeInfo.Add(targetDgv.Rows(i).Cells("住所CD").Value.ToString)
                     Else
                         targetDgv.Rows(i).Cells("Import").Value = False
                         targetDgv.Rows(i).DefaultCellStyle.BackColor = Color.White
                         ' ArrayList.Remove drops only the first equal string, so two rows with the
                         ' same address text remove one entry each.
                         Me.arrViewText.Remove(zipCode)
-                        Me._arrAddresscodeInfo.Remove(CStr(targetDgv.Rows(i).Cells("住所CD").Value.ToString))
+                        Me._arrAddresscodeInfo.Remove(targetDgv.Rows(i).Cells("住所CD").Value.ToString)
                     End If
                 Next
 
@@ -513,7 +511,7 @@ Public Class ZipCodePanel
         ' The grid may show a filtered copy, so _zipcodeDt's Import column is resynchronised from
         ' _arrAddresscodeInfo, which stays the single record of what is selected.
         For Each zipCodeRow As DataRow In Me._zipcodeDt.Rows
-            If _arrAddresscodeInfo.Contains(CStr(zipCodeRow("住所CD").ToString)) Then
+            If _arrAddresscodeInfo.Contains(zipCodeRow("住所CD").ToString) Then
                 zipCodeRow("Import") = True
             Else
                 zipCodeRow("Import") = False
