@@ -8,7 +8,7 @@ Public Class ConfigPanel
     ''' The values are saved as integers under Area/ReinsArea and handed on as ReinsArea, so they
     ''' must not be renumbered: rbnNational is 0, Kinki 2, Friends 3, WestJp 4, and 1 is unused.
     ''' </summary>
-    Private Enum RainsType
+    Private Enum ReinsType
 
         rbnNational
         Kinki = 2
@@ -22,7 +22,7 @@ Public Class ConfigPanel
     '---------------------------------------------------------------------------------
 
     ' レインズタイプ
-    Private _rainsType As RainsType
+    Private _reinsType As ReinsType
 
     ' 動作モード
 
@@ -69,18 +69,18 @@ Public Class ConfigPanel
         If (rbn.Checked) Then
             Select Case True
                 Case rbn Is rbnNational
-                    _rainsType = RainsType.rbnNational
+                    _reinsType = ReinsType.rbnNational
                     ' Only the national region uses 1. This mapping must match the one in
                     ' SetConfigParam.
                     _useNewReins = 1
                 Case rbn Is rbnKinki
-                    _rainsType = RainsType.Kinki
+                    _reinsType = ReinsType.Kinki
                     _useNewReins = 0
                 Case rbn Is rbnFriends
-                    _rainsType = RainsType.Friends
+                    _reinsType = ReinsType.Friends
                     _useNewReins = 0
                 Case rbn Is rbnWestJp
-                    _rainsType = RainsType.WestJp
+                    _reinsType = ReinsType.WestJp
                     _useNewReins = 0
             End Select
         End If
@@ -104,10 +104,10 @@ Public Class ConfigPanel
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         ' True when Shift is not held, so Enter moves forward and Shift+Enter moves back.
-        Dim ShiftKeys As Boolean = (keyData And Keys.Shift) = 0
+        Dim forward As Boolean = (keyData And Keys.Shift) = 0
 
         If (keyData And Keys.KeyCode) = Keys.Enter Then
-            Me.SelectNextControl(Me.ActiveControl, ShiftKeys, True, True, True)
+            Me.SelectNextControl(Me.ActiveControl, forward, True, True, True)
             Return True
         End If
 
@@ -155,22 +155,22 @@ Public Class ConfigPanel
                 p.KeyName = "ReinsArea"
                 ' A missing key yields rbnNational. A stored number outside the enum matches no
                 ' Case, so the buttons and _useNewReins keep their current state.
-                _rainsType = CType(p.GetInteger(RainsType.rbnNational), RainsType)
+                _reinsType = CType(p.GetInteger(ReinsType.rbnNational), ReinsType)
 
-                Select Case _rainsType
-                    Case RainsType.rbnNational
+                Select Case _reinsType
+                    Case ReinsType.rbnNational
                         ' The designer already checks rbnNational, so setting it again raises no
                         ' CheckedChanged, and _useNewReins has to be set here as well as in the
                         ' handler.
                         Me.rbnNational.Checked = True
                         _useNewReins = 1
-                    Case RainsType.Kinki
+                    Case ReinsType.Kinki
                         Me.rbnKinki.Checked = True
                         _useNewReins = 0
-                    Case RainsType.Friends
+                    Case ReinsType.Friends
                         Me.rbnFriends.Checked = True
                         _useNewReins = 0
-                    Case RainsType.WestJp
+                    Case ReinsType.WestJp
                         Me.rbnWestJp.Checked = True
                         _useNewReins = 0
                 End Select
@@ -269,7 +269,7 @@ Public Class ConfigPanel
         cfgInfo.Member5 = Me.txtMember5.Text
         ' Texts are passed as typed, with no trimming or checks, because Next is always enabled on
         ' load.
-        cfgInfo.ReinsArea = CInt(_rainsType)
+        cfgInfo.ReinsArea = CInt(_reinsType)
         cfgInfo.WalkMode = _workMode
         cfgInfo.UseNewReins = _useNewReins
         cfgInfo.TrainNm = Me.txtRail.Text

@@ -273,7 +273,7 @@ Public Class ZipCodePanel
 
 #End Region
 
-#Region "DragAndDrog"
+#Region "DragAndDrop"
 
     Private Sub dgvImport_DragEnter(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles dgvImport.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
