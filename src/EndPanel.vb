@@ -12,7 +12,7 @@ Public Class EndPanel
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
     End Sub
 
-    Private WithEvents _dgw As New BackgroundWorker
+    Private WithEvents _bgw As New BackgroundWorker
 
     Protected Overrides Sub OnLoad(e As System.EventArgs)
         Call MyBase.OnLoad(e)
@@ -20,18 +20,18 @@ Public Class EndPanel
         ' whether the load succeeded or failed.
         Parent_AllowEnd = False
         ProgressBar1.Style = ProgressBarStyle.Marquee
-        _dgw.RunWorkerAsync()
+        _bgw.RunWorkerAsync()
     End Sub
 
     ''' <summary>
     ''' The worker is disposed together with the panel.
     ''' </summary>
     Protected Overrides Sub BasePanel_Disposed(sender As Object, e As System.EventArgs)
-        _dgw.Dispose()
-        _dgw = Nothing
+        _bgw.Dispose()
+        _bgw = Nothing
     End Sub
 
-    Private Sub _dgw_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles _dgw.DoWork
+    Private Sub _bgw_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles _bgw.DoWork
         Try
             ' Any exception is turned into False, so e.Result is always a Boolean and the CBool in
             ' RunWorkerCompleted always has a value to read.
@@ -45,7 +45,7 @@ Public Class EndPanel
     ''' <summary>
     ''' Runs on the UI thread, so the controls can be touched directly here.
     ''' </summary>
-    Private Sub _dgw_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles _dgw.RunWorkerCompleted
+    Private Sub _bgw_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles _bgw.RunWorkerCompleted
         If CBool(e.Result) = True Then
             Logger.LogWrite("正常終了", Logger.MessageType.Debug)
         Else
